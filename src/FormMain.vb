@@ -1,0 +1,280 @@
+Imports OpenQA.Selenium
+Imports OpenQA.Selenium.Chrome
+Imports Microsoft.AspNet.SignalR.Client
+Imports System.Runtime.InteropServices
+Imports GrapeCity.Win.Editors
+Imports TXTextControl
+Imports System.IO
+Imports System.Threading
+Imports System.Diagnostics.CodeAnalysis
+Imports Microsoft.Win32
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    'Form は、Dispose をオーバーライドしてコンポーネント一覧をクリーンアップします。
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Finally block makes the base Form release its window handle and child controls even
+        ' when disposing the component container throws.
+        Try
+            ' Components are disposed only on an explicit Dispose call. On the finalizer path
+            ' (disposing False) other managed objects may already be finalized, so they are left
+            ' alone.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents TimerPlay As System.Windows.Forms.Timer
+    Friend WithEvents SCutKeyListTStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripText As ToolStrip
+    Friend WithEvents TSBtnKutoten As ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents TSBtnRemoveName As ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents TSBtnRemoveCR As ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents TSBtnRemoveSpace As ToolStripButton
+
+    Private vhashp As VT_LIB.VHash
+    ''' <summary>
+    ''' This MessageBox style flag keeps the box above all other windows. It can be Or-combined with
+    ''' the other MessageBox flags.
+    ''' </summary>
+    Private Const MB_TOPMOST As Integer = &H40000
+    Private splashscreenp As SplashScreen
+    ''' <summary>
+    ''' hubConnection with myHub and hubConnectionS with myHubS are two independent SignalR
+    ''' connections. Each hub proxy only sends and receives over the connection that created it.
+    ''' </summary>
+    Public hubConnection As Microsoft.AspNet.SignalR.Client.HubConnection
+    Public myHub As IHubProxy
+    Private srvurlfull As String
+    Private _dispather As System.Windows.Threading.Dispatcher
+    Public grname As String
+    Public uname As String
+    Public idpass As String
+    Private hubstartflg As Boolean
+    Public flogin As FormLogin
+    Public fmlicenseput As FormLicensePut
+    Private usercntAllowTrial As Integer
+    Private usercntAllow As Integer
+    Private tsAllowTrial As TimeSpan
+    Private tsAllow As TimeSpan
+    Private usercntNow As Integer
+    Public nomalcolorfore As Color
+    Public nomalcolorback As Color
+    Public importantcolorfore As Color
+    Public importantcolorback As Color
+    Public urgentcolorfore As Color
+    Public urgentcolorback As Color
+    Public nomalfontname As String
+    Public nomalfontsize As String
+    Public importantfontname As String
+    Public importantfontsize As String
+    Public urgentfontname As String
+    Public urgentfontsize As String
+    Public nomalwinwidth As Integer
+    Public nomalwinheight As Integer
+    Public importantwinwidth As Integer
+    Public importantwinheight As Integer
+    Public urgentwinwidth As Integer
+    Public urgentwinheight As Integer
+    Public flgfromregistry As Boolean
+    Private formchromemsgp As FormChromeMsg
+    Private formlistmember As FormListMember
+    Private p1 As Process
+    Private hash As String
+    Private randomval As Random
+    Private usernamep As String
+    Private ivdatap As String
+    Private passwordChars1 As String
+    Private passwordChars2 As String
+    Private service As ChromeDriverService
+    Private webDriver As IWebDriver
+    Private hubConnectionS As Microsoft.AspNet.SignalR.Client.HubConnection
+    Private myHubS As IHubProxy
+    Private _dispatherS As System.Windows.Threading.Dispatcher
+    Private _dispatherS2 As System.Windows.Threading.Dispatcher
+    Private gpaneltextheight As Integer
+    Private ggcpretextheight As Integer
+    ''' <summary>
+    ''' ToolStripControlHost wraps ordinary controls, such as the member CheckBox, so they can sit
+    ''' inside a ToolStrip.
+    ''' </summary>
+    Private TSNum As ToolStripControlHost
+    Private TSCheckBMember As ToolStripControlHost
+    Public ctrlChBMember As CheckBox
+    Private TSCheckBRec As ToolStripControlHost
+    Private TSCheckBText As ToolStripControlHost
+    Private ftime As String
+    Private fnflg As Boolean
+    Private oldmeheight As Integer
+    Private dt0 As DateTime
+    Private dt As DateTime
+    Private ts0 As TimeSpan
+    Private ts As TimeSpan
+    Private tsR As TimeSpan
+    Private timeflg As Boolean
+    Public dfilename As String
+    Public gdirty As Boolean
+    Private _documentStreamType As StreamType
+    Public gfontname As String
+    Public gfontsize As Integer
+    Public gfonttype As FontStyle
+    Public gmargintop As Integer
+    Public gmarginbottom As Integer
+    Public gmarginleft As Integer
+    Public gmarginright As Integer
+    Public gpagekind As Integer
+    Public gpagelandscape As Boolean
+    Public gdocufontcolor As Integer
+    Public gdocufontbackcolor As Integer
+    Public gdocudocucolor As Integer
+    Public gheadertext As String
+    Public gheadermargin As Integer
+    Public gheaderAlign As Integer
+    Public gfootertext As String
+    Public gfootermargin As Integer
+    Public gfooterAlign As Integer
+    Public gfooterstyle As Integer
+    Public gtextframever As Integer
+    Public gtextframehori As Integer
+    Public gtextframeborderwidth As Integer
+    Public gtextframebackcolor As Integer
+    Public gtablerow As Integer
+    Public gtablecolumn As Integer
+    Public gtableborderline As Integer
+    Public gtablelinecolor As Integer
+    Public gtablebackcolor As Integer
+    Public gColorNumAfter As Integer
+    Public recfile As String
+    Public hwnwav As IntPtr
+    Public wfileinfo As VWFILEINFO
+    Private waveinfo As VWFILEINFO
+    Private myrec As MciRecorder
+    Private reccnt As Integer
+    ''' <summary>
+    ''' Windows posts this message to the registering window when a RegisterHotKey combination is
+    ''' pressed. Its WParam carries the id given at registration.
+    ''' </summary>
+    Private Const WM_HOTKEY As Integer = &H312
+    ''' <summary>
+    ''' This is the start of the range reserved for window-private messages. Custom messages are
+    ''' WM_USER plus an offset.
+    ''' </summary>
+    Private Const WM_USER As Integer = &H400
+    ''' <summary>
+    ''' Ids, modifiers and virtual keys are paired by their trailing digit: hotkey n is
+    ''' MyHotkeyModifier n plus MyHotkeyVirtualKey n under WM_MyHotkeyId n. Each id must be unique
+    ''' for the window, and the same id must later be given to UnregisterHotKey.
+    ''' </summary>
+    Public WM_MyHotkeyId1 As Integer
+    Public WM_MyHotkeyId2 As Integer
+    Public WM_MyHotkeyId3 As Integer
+    Public WM_MyHotkeyId4 As Integer
+    Public WM_MyHotkeyId5 As Integer
+    Public WM_MyHotkeyId6 As Integer
+    Public WM_MyHotkeyId7 As Integer
+    ''' <summary>
+    ''' Hotkey 1 has no modifier. While it is registered, a plain Escape press anywhere in the
+    ''' system goes to this window, and the focused application does not receive it.
+    ''' </summary>
+    Private Const MyHotkeyModifier1 As ModifierFlags = ModifierFlags.None
+    Private Const MyHotkeyModifier2 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyModifier3 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyModifier4 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyModifier5 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyModifier6 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyModifier7 As ModifierFlags = ModifierFlags.ALT
+    Private Const MyHotkeyVirtualKey1 As Keys = Keys.Escape
+    Private Const MyHotkeyVirtualKey2 As Keys = Keys.K
+    Private Const MyHotkeyVirtualKey3 As Keys = Keys.J
+    Private Const MyHotkeyVirtualKey4 As Keys = Keys.U
+    Private Const MyHotkeyVirtualKey5 As Keys = Keys.End
+    Private Const MyHotkeyVirtualKey6 As Keys = Keys.M
+    Private Const MyHotkeyVirtualKey7 As Keys = Keys.Z
+    Private flgscutclose As Boolean
+    Private flgtaskclick As Boolean
+    ''' <summary>
+    ''' These are typed Object, so their members are resolved by late binding at run time. Using
+    ''' them requires Option Strict Off.
+    ''' </summary>
+    Public users As Object
+    Public reusers As Object
+    Public userscnt As Integer
+    Public flgeditnow As Boolean
+    Private viewer As MyClipboardViewer
+    Public errlog As String
+    Private sjisEnc As System.Text.Encoding
+    Public chusr As Boolean
+    Private flgshown As Boolean
+    Public flgcheckme As Boolean
+    Public flgcheckusr As Boolean
+
+    ''' <summary>
+    ''' Returns milliseconds since Windows started. As an unsigned 32-bit count it wraps after about
+    ''' 49.7 days; read into Integer it turns negative after about 24.8 days.
+    ''' </summary>
+    Private Declare Function timeGetTime Lib "winmm.dll" () As Integer
+    Private Declare Function DestroyCaret Lib "user32" () As Long
+
+    ''' <summary>
+    ''' Entry points that take a file name use DllImport with CharSet.Unicode, so the path is passed
+    ''' as UTF-16. The Declare forms below default to ANSI, but none of them pass strings.
+    ''' </summary>
+    <DllImport("VWSound.dll", EntryPoint:="VWSoundOpen", CharSet:=CharSet.Unicode)>
+    Private Shared Function VWSoundOpen(ByVal filename As String, ByVal nstart As Long, ByVal nend As Long, ByVal hwnd As IntPtr) As IntPtr
+    End Function
+
+    <DllImport("VWSound.dll", EntryPoint:="VWSoundLoad", CharSet:=CharSet.Unicode)>
+    Private Shared Function VWSoundLoad(ByVal filename As String, ByVal starttime As Long, ByVal endtime As Long) As IntPtr
+    End Function
+
+    <DllImport("VWSound.dll", EntryPoint:="VWSoundClipFile", CharSet:=CharSet.Unicode)>
+    Private Shared Function VWSoundClipFile(ByVal handle As IntPtr, ByVal starttime As Long, ByVal endtime As Long, ByVal filename As String) As IntPtr
+    End Function
+
+    <DllImport("VWSound.dll", EntryPoint:="VWSoundSaveFile", CharSet:=CharSet.Unicode)>
+    Private Shared Function VWSoundSaveFile(ByVal handle As IntPtr, ByVal filename As String) As IntPtr
+    End Function
+
+    Private Declare Function VWSoundPlay Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
+    Private Declare Function VWSoundStop Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
+    Private Declare Function VWSoundPause Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
+    ''' <summary>
+    ''' A VB Long is 64 bits wide, so the time arguments and results in these declarations cross the
+    ''' call as 64-bit values.
+    ''' </summary>
+    Private Declare Function VWSoundSeek Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal time As Long) As Integer
+    Private Declare Function VWSoundClose Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
+    Private Declare Function VWSoundGetTimeCounter Lib "VWSound.dll" (ByVal handle As IntPtr) As Long
+    Private Declare Function VWSoundGetLevel Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
+    Private Declare Function VWSoundSetVolume Lib "VWSound.dll" (ByVal volume As Integer) As Long
+    Private Declare Function VWSoundGetVolume Lib "VWSound.dll" () As Integer
+    Private Declare Function VWSoundSetSpeed Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal speed As Double, ByVal bpitch As Boolean) As Integer
+    Private Declare Function VWSoundClip Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal starttime As Long, ByVal endtime As Long) As Integer
+    Private Declare Function VWSoundCut Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal starttime As Long, ByVal endtime As Long) As Integer
+    Private Declare Function VWSoundCopy Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal starttime As Long, ByVal endtime As Long) As Integer
+    Private Declare Function VWSoundOpenMemory Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal starttime As Long, ByVal endtime As Long, ByVal hwnd As IntPtr) As Integer
+    ''' <summary>
+    ''' The VWFILEINFO argument is passed by reference, so the DLL fills the caller's structure in
+    ''' place.
+    ''' </summary>
+    Private Declare Function VWSoundGetFileInfo Lib "VWSound.dll" (ByVal handle As IntPtr, ByRef fileinfo As VWFILEINFO) As Integer
+    Private Declare Function VWSoundPaste Lib "VWSound.dll" (ByVal handle As IntPtr, ByVal starttime As Long) As Integer
+    Private Declare Function RegisterHotKey Lib "user32" (ByVal hwnd As Integer, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
+    Private Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As Integer, ByVal id As Integer) As Integer
+    ''' <summary>
+    ''' Returns the number of wave input devices present. Zero means there is nothing to record
+    ''' from.
+    ''' </summary>
+    Private Declare Function waveInGetNumDevs Lib "winmm.dll" () As Integer
+End Class
