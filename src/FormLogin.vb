@@ -4,7 +4,7 @@ Imports System.Security.Cryptography
 Imports System.Text
 
 Public Class FormLogin
-    Private vhashp As VT_LIB.VHash
+    Private vhashp As New VT_LIB.VHash
     ''' <summary>
     ''' Raw Win32 flag OR'ed into MsgBox styles so prompts appear above other windows while this
     ''' form is hidden or minimized.
@@ -33,8 +33,8 @@ Public Class FormLogin
     Public resta As Integer
     Public olduname As String
 
-    Public LicenseTermTrial As TimeSpan
-    Public LicenseTerm As TimeSpan
+    Public LicenseTermTrial As TimeSpan = TimeSpan.FromDays(14)
+    Public LicenseTerm As TimeSpan = TimeSpan.FromDays(365)
 
     Private Declare Function timeGetTime Lib "winmm.dll" () As Integer
     Private Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As Integer, ByVal id As Integer) As Integer
@@ -628,18 +628,6 @@ Err:
         End
 Err:
     End Sub
-    Private Sub Wait(ByVal waittime As Long)
-        '「waitTime」に指定された秒数(ミリ秒)経過するまで処理を止める
-        On Error GoTo Err
-        Dim start_time As Long = timeGetTime()
-
-        ' timeGetTime counts milliseconds. Messages keep being processed while waiting.
-        While (timeGetTime() - start_time) < waittime
-            Call Application.DoEvents()
-        End While
-Err:
-    End Sub
-
     Private Sub FormLogin_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         On Error GoTo Err
 

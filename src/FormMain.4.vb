@@ -87,6 +87,68 @@ Partial Public Class FormMain
 err1:
     End Sub
 
+    ''' <summary>
+    ''' Per speaker line "〇（name）　text  ": the pauses inside the text become 「、」 and the text ends
+    ''' with 「。」 in place of its trailing spaces. The label stays as it is.
+    ''' </summary>
+    Private Sub kutoten2()
+
+        Dim rf As Integer
+
+        Dim tt As Integer = vhashp.vsha1()
+        If (tt = 0) Then
+            MsgBox("ライセンスされていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            closeNotify()
+            flogin.exitMe()
+            End
+        End If
+
+        If flogin.trialflg = True Then
+            MsgBox("体験版では実行できません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            Exit Sub
+        End If
+
+        On Error GoTo err1
+
+        If Me.TextControl.Text = "" Then
+            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            Exit Sub
+        End If
+
+        Me.TextControl.SelectAll()
+        Me.TextControl.Copy()
+
+        Dim r As New Regex("^(〇.+?）　)(.*)$")
+        Dim lines() As String = Me.TextControl.Text.Split(CChar(vbLf))
+        For i As Integer = 0 To lines.Length - 1
+            Dim m As Match = r.Match(lines(i))
+            If m.Success Then
+                Dim body As String = m.Groups(2).Value.Trim(" "c, "　"c)
+                body = Regex.Replace(body, "[ 　]+", "、")
+                If body <> "" And Not body.EndsWith("。") Then
+                    body = body & "。"
+                End If
+                lines(i) = m.Groups(1).Value & body
+            End If
+        Next
+        Me.TextControl.Text = String.Join(vbLf, lines)
+
+        Me.TopMost = True
+        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        Me.TopMost = False
+        If rf = vbYes Then
+            Me.TextControl.Focus()
+            Me.TextControl.Text = ""
+            Me.TextControl.Select(0, 0)
+            Me.TextControl.Focus()
+            Me.TextControl.Paste()
+        End If
+
+        Me.TextControl.Select(Me.TextControl.Text.Length, 0)
+        Exit Sub
+err1:
+    End Sub
+
     Private Sub TimerCount_Tick(sender As Object, e As EventArgs) Handles TimerCount.Tick
 
 

@@ -8,6 +8,7 @@ Imports System.IO
 Imports System.Threading
 Imports System.Diagnostics.CodeAnalysis
 Imports Microsoft.Win32
+Imports Keys = System.Windows.Forms.Keys
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
@@ -198,9 +199,9 @@ Partial Public Class FormMain
     Private Const MyHotkeyVirtualKey2 As Keys = Keys.K
     Private Const MyHotkeyVirtualKey3 As Keys = Keys.J
     Private Const MyHotkeyVirtualKey4 As Keys = Keys.U
-    Private Const MyHotkeyVirtualKey5 As Keys = Keys.End
-    Private Const MyHotkeyVirtualKey6 As Keys = Keys.M
-    Private Const MyHotkeyVirtualKey7 As Keys = Keys.Z
+    Private Const MyHotkeyVirtualKey5 As Keys = Keys.M
+    Private Const MyHotkeyVirtualKey6 As Keys = Keys.Z
+    Private Const MyHotkeyVirtualKey7 As Keys = Keys.End
     Private flgscutclose As Boolean
     Private flgtaskclick As Boolean
     ''' <summary>
@@ -218,6 +219,18 @@ Partial Public Class FormMain
     Private flgshown As Boolean
     Public flgcheckme As Boolean
     Public flgcheckusr As Boolean
+    ''' <summary>
+    ''' Title of every message box.
+    ''' </summary>
+    Private Const msgtitle As String = "Voice Rep Meeting"
+    ''' <summary>
+    ''' Virtual key of Escape, registered as hotkey 1 while recognition runs.
+    ''' </summary>
+    Private Const VK_ESC As Integer = &H1B
+    ''' <summary>
+    ''' Second 16-character page key, made by GeneratePassword2 and passed to the page as ip.
+    ''' </summary>
+    Private wivpp As String
 
     ''' <summary>
     ''' Returns milliseconds since Windows started. As an unsigned 32-bit count it wraps after about
@@ -277,4 +290,203 @@ Partial Public Class FormMain
     ''' from.
     ''' </summary>
     Private Declare Function waveInGetNumDevs Lib "winmm.dll" () As Integer
+
+    ''' <summary>
+    ''' Sets the values the form's code reads, collapses the pre-text box, adds the toolbar's hosted
+    ''' controls, registers the hotkeys and connects to the meeting hub.
+    ''' </summary>
+    Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        vhashp = New VT_LIB.VHash
+        randomval = New Random
+        passwordChars1 = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789"
+        passwordChars2 = passwordChars1
+        dfilename = "無題"
+        recfile = MciRecorder.RecFile
+        idpass = grname
+        usercntAllowTrial = 3
+        usercntAllow = 10
+        tsAllowTrial = TimeSpan.FromHours(1)
+        tsAllow = TimeSpan.FromHours(1)
+        WM_MyHotkeyId1 = 1
+        WM_MyHotkeyId2 = 2
+        WM_MyHotkeyId3 = 3
+        WM_MyHotkeyId4 = 4
+        WM_MyHotkeyId5 = 5
+        WM_MyHotkeyId6 = 6
+        WM_MyHotkeyId7 = 7
+        viewer = New MyClipboardViewer
+        formlistmember = New FormListMember
+        formlistmember.fmmain = Me
+
+        'プレテキストは音声認識中だけ表示する
+        ggcpretextheight = GcPreTextBox.Height
+        GcPreTextBox.Visible = False
+        PanelMain.Height -= ggcpretextheight
+        Me.Height -= ggcpretextheight
+
+        'リフレッシュ間隔とメンバー表示
+        TSNum = New ToolStripControlHost(New NumericUpDown With {.Minimum = 1, .Value = 10, .Width = 50})
+        ToolStripMic.Items.Insert(ToolStripMic.Items.IndexOf(TSLblRefreshTerm) + 1, TSNum)
+        ctrlChBMember = New CheckBox With {.Text = "メンバー", .AutoSize = True, .BackColor = Color.Transparent}
+        AddHandler ctrlChBMember.CheckedChanged, AddressOf ctrlChBMember_CheckedChanged
+        TSCheckBMember = New ToolStripControlHost(ctrlChBMember)
+        ToolStripMic.Items.Insert(ToolStripMic.Items.IndexOf(ToolStripSeparator6), TSCheckBMember)
+
+        'ホットキーを登録する（Escは音声認識中だけ）
+        Try
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId2, MyHotkeyModifier2, MyHotkeyVirtualKey2)
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId3, MyHotkeyModifier3, MyHotkeyVirtualKey3)
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId4, MyHotkeyModifier4, MyHotkeyVirtualKey4)
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId5, MyHotkeyModifier5, MyHotkeyVirtualKey5)
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId6, MyHotkeyModifier6, MyHotkeyVirtualKey6)
+            RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId7, MyHotkeyModifier7, MyHotkeyVirtualKey7)
+        Catch ex As Exception
+        End Try
+
+        NotifyIcon1.Visible = True
+        If flogin.trialflg = True Then
+            Me.Text = String.Format(msgtitle & " (体験版:{0}まで）---norrirex 【ログイン名：{1}】", flogin.limitdate, uname)
+        Else
+            Me.Text = String.Format(msgtitle & " (製品版:{0}まで）---norrirex 【ログイン名：{1}】", flogin.limitdate, uname)
+        End If
+
+        '会議サーバーに接続する
+        srvurlfull = My.Settings.ServerUrl
+        hubConnection = New HubConnection(srvurlfull)
+        myHub = hubConnection.CreateHubProxy("vHub")
+        myHub.On(Of Integer)("GroupCount", Sub(n) usercntNow = n)
+        myHub.On(Of Boolean)("CheckMe",
+            Sub(b)
+                chusr = b
+                flgcheckme = True
+            End Sub)
+        myHub.On(Of String())("AllUsersName", AddressOf SetUsers)
+        myHub.On(Of String, String)("Receive", AddressOf ReceiveGroupMessage)
+        Try
+            hubConnection.Start().Wait()
+            myHub.Invoke("ReUserSet", New Object() {uname, grname}).Wait()
+            myHub.Invoke("AllUsersName", New Object() {grname})
+        Catch ex As Exception
+            MsgBox("正しくネット接続されていない可能性があります。" & vbCrLf &
+                   "ネット接続を確認してください。", 0 + 262144 + 65536, msgtitle)
+        End Try
+    End Sub
+
+    Private Sub ctrlChBMember_CheckedChanged(sender As Object, e As EventArgs)
+        If ctrlChBMember.Checked Then
+            formlistmember.Show()
+        Else
+            formlistmember.Hide()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Main hub "AllUsersName": the group's names refill the members list.
+    ''' </summary>
+    Private Sub SetUsers(ByVal names As String())
+        Me.BeginInvoke(
+            Sub()
+                Try
+                    users = names
+                    userscnt = names.Length
+                    formlistmember.ListBMember.Items.Clear()
+                    For i As Integer = 0 To userscnt - 1
+                        formlistmember.ListBMember.Items.Add(users(i))
+                    Next
+                Catch ex As Exception
+                    Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Main hub "Receive": a member's line, encrypted with idpass, goes to the end of the document.
+    ''' </summary>
+    Private Sub ReceiveGroupMessage(ByVal group As String, ByVal message As String)
+        Me.BeginInvoke(
+            Sub()
+                Try
+                    TextControl.Select(TextControl.Text.Length, 0)
+                    TextControl.Selection.Text = DecryptStringS(message, idpass)
+                Catch ex As Exception
+                    Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Removes the tray icon before the program ends, as FormLogin's closing does.
+    ''' </summary>
+    Public Sub closeNotify()
+        If NotifyIcon1 IsNot Nothing Then
+            NotifyIcon1.Visible = False
+            NotifyIcon1.Dispose()
+            NotifyIcon1 = Nothing
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' True when the connection ID of this window is the one the login form has just checked.
+    ''' </summary>
+    Private Function IDCheck() As Boolean
+        Return Not String.IsNullOrEmpty(grname) AndAlso grname = flogin.TextBCNID.Text
+    End Function
+
+    ''' <summary>
+    ''' Restarts through FormLogin's restart path: its FormClosing leaves the hub and restarts.
+    ''' </summary>
+    Private Sub StartFunc2()
+        flogin.resta = 1
+        flogin.Close()
+    End Sub
+
+    Private Sub StartFunc3()
+        Application.Restart()
+        End
+    End Sub
+
+    ''' <summary>
+    ''' The page hub's messages are Base64 text encrypted with the keys srstart put in the page URL:
+    ''' ip (wivpp) is the key and iv (ivdatap) the initialization vector.
+    ''' </summary>
+    Private Function DecryptPageMessage(ByVal message As String) As String
+        Return DecryptStringFromBytes(Convert.FromBase64String(message), System.Text.Encoding.UTF8.GetBytes(wivpp), System.Text.Encoding.UTF8.GetBytes(ivdatap))
+    End Function
+
+    ''' <summary>
+    ''' Page hub "ReceiveInterTrim": the interim result replaces the text of the pre-text box.
+    ''' </summary>
+    Private Sub AddMessageInterTrim(ByVal name As String, ByVal message As String)
+        Try
+            Dim text As String = DecryptPageMessage(message)
+            Me.BeginInvoke(Sub() GcPreTextBox.Text = text)
+        Catch ex As Exception
+            Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Page hub "Receive": a final result goes to the meeting as srstop sends it, the pre-text box is
+    ''' emptied, and the text is put on the clipboard unless viewer.cpflg is 1 (trial).
+    ''' </summary>
+    Private Sub AddMessage(ByVal name As String, ByVal message As String)
+        Try
+            Dim text As String = DecryptPageMessage(message)
+            Me.BeginInvoke(
+                Sub()
+                    Try
+                        Dim encstr As String = EncryptStringS("〇（" & uname & "）　" & text & "  " & vbLf, idpass)
+                        myHub.Invoke("Send", New Object() {grname, encstr})
+                        GcPreTextBox.Text = ""
+                        If viewer.cpflg = 0 Then
+                            Clipboard.SetText(text)
+                        End If
+                    Catch ex As Exception
+                        Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
+                    End Try
+                End Sub)
+        Catch ex As Exception
+            Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
+        End Try
+    End Sub
 End Class
