@@ -826,7 +826,7 @@ L0:
 
     End Sub
 
-    Private Sub TSBtnHowtoMic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnHowtoMic.Click
+    Private Sub TSBtnHowtoMic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnHowtoMic.Click, HelpTStripMenuItem.Click
 
         On Error GoTo L0
 

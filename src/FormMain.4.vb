@@ -183,27 +183,27 @@ err1:
     ''' <summary>
     ''' flgeditnow is true only while the command runs.
     ''' </summary>
-    Private Sub TSBtnKutoten_Click(sender As Object, e As EventArgs)
+    Private Sub TSBtnKutoten_Click(sender As Object, e As EventArgs) Handles TSBtnKutoten.Click
         flgeditnow = True
         kutoten2()
         flgeditnow = False
     End Sub
 
-    Private Sub TSBtnRemoveName_Click(sender As Object, e As EventArgs)
+    Private Sub TSBtnRemoveName_Click(sender As Object, e As EventArgs) Handles TSBtnRemoveName.Click
         flgeditnow = True
         removename()
         flgeditnow = False
 
     End Sub
 
-    Private Sub TSBtnRemoveCR_Click(sender As Object, e As EventArgs)
+    Private Sub TSBtnRemoveCR_Click(sender As Object, e As EventArgs) Handles TSBtnRemoveCR.Click
         flgeditnow = True
         removecr()
         flgeditnow = False
 
     End Sub
 
-    Private Sub TSBtnRemoveSpace_Click(sender As Object, e As EventArgs)
+    Private Sub TSBtnRemoveSpace_Click(sender As Object, e As EventArgs) Handles TSBtnRemoveSpace.Click
         flgeditnow = True
         removespace()
         flgeditnow = False
@@ -348,7 +348,7 @@ err1:
 err1:
     End Sub
 
-    Private Sub TSMenuItemSRStart_Click(sender As Object, e As EventArgs) Handles TSMenuItemSRStart.Click
+    Private Sub TSMenuItemSRStart_Click(sender As Object, e As EventArgs) Handles TSMenuItemSRStart.Click, TSBtnSRStart.Click
 
 
         On Error GoTo err1

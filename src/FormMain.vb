@@ -489,4 +489,134 @@ Partial Public Class FormMain
             Console.Error.WriteLine(msgtitle & ": " & ex.ToString)
         End Try
     End Sub
+
+    'タスクトレイのメニュー
+    Private Sub OpenTSMenuItem_Click(sender As Object, e As EventArgs) Handles OpenTSMenuItem.Click
+        Me.Show()
+        Me.WindowState = FormWindowState.Normal
+        Me.Activate()
+        OpenTSMenuItem.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Ends the program through FormLogin's closing: its confirmation, leaving the hub, cleanup.
+    ''' </summary>
+    Private Sub CloseTSMenuItem_Click(sender As Object, e As EventArgs) Handles CloseTSMenuItem.Click
+        flogin.Close()
+    End Sub
+
+    Private Sub FormMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            flogin.Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Clears the saved login and restarts through FormLogin's restart path, so the login window
+    ''' opens empty.
+    ''' </summary>
+    Private Sub LogOffTSMenuItem_Click(sender As Object, e As EventArgs) Handles LogOffTSMenuItem.Click
+        Const path As String = "Software\SolreZo\VoiceRepMeeting\InitData"
+        Dim regkey As Microsoft.Win32.RegistryKey
+        regkey = Microsoft.Win32.Registry.CurrentUser
+        regkey = regkey.CreateSubKey(path)
+        regkey.SetValue("username", "")
+        regkey.SetValue("connectionid", "")
+        regkey.Close()
+        flogin.resta = 1
+        flogin.Close()
+    End Sub
+
+    Private Sub VersionTSMenuItem_Click(sender As Object, e As EventArgs) Handles VersionTSMenuItem.Click
+        MsgBox(msgtitle & vbCrLf & "バージョン " & My.Application.Info.Version.ToString, 0 + 262144 + 65536, msgtitle)
+    End Sub
+
+    Private Sub LicensePutTSMenuItem_Click(sender As Object, e As EventArgs) Handles LicensePutTSMenuItem.Click
+        fmlicenseput.ShowDialog()
+    End Sub
+
+    Private Sub SCutKeyListTStripMenuItem_Click(sender As Object, e As EventArgs) Handles SCutKeyListTStripMenuItem.Click
+        '体験版の一覧には Ctrl+V（認識結果の貼り付け）がない
+        If flogin.trialflg = True Then
+            Dim fmscut As New FormShortCutTrial
+            fmscut.Show()
+        Else
+            Dim fmscut As New FormShortCut
+            fmscut.Show()
+        End If
+    End Sub
+
+    '録音した音声の再生
+    Private Sub TSBtnSoundPlay_Click(sender As Object, e As EventArgs) Handles TSBtnSoundPlay.Click
+        On Error GoTo err1
+        hwnwav = VWSoundOpen(recfile, 0, 0, Me.Handle)
+        VWSoundGetFileInfo(hwnwav, wfileinfo)
+        VWSoundPlay(hwnwav)
+        TimerPlay.Start()
+
+        TSBtnSoundPlay.Enabled = False
+        TSBtnSoundStop.Enabled = True
+        Exit Sub
+err1:
+    End Sub
+
+    Private Sub TSBtnSoundStop_Click(sender As Object, e As EventArgs) Handles TSBtnSoundStop.Click
+        soundstop()
+    End Sub
+
+    ' The time counter reaching the recording's length is the end of playback.
+    Private Sub TimerPlay_Tick(sender As Object, e As EventArgs) Handles TimerPlay.Tick
+        On Error GoTo err1
+        If VWSoundGetTimeCounter(hwnwav) >= wfileinfo.length Then
+            soundstop()
+        End If
+        Exit Sub
+err1:
+        TimerPlay.Stop()
+    End Sub
+
+    Private Sub soundstop()
+        TimerPlay.Stop()
+        TSBtnSoundPlay.Enabled = True
+        TSBtnSoundStop.Enabled = False
+        On Error GoTo err1
+        VWSoundStop(hwnwav)
+        VWSoundClose(hwnwav)
+        hwnwav = IntPtr.Zero
+        Exit Sub
+err1:
+    End Sub
+
+    ''' <summary>
+    ''' WM_HOTKEY carries the id of the hotkey in WParam: the ids follow FormShortCut's list.
+    ''' </summary>
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        If m.Msg <> WM_HOTKEY Then
+            MyBase.WndProc(m)
+            Exit Sub
+        End If
+        Select Case m.WParam.ToInt32
+            Case WM_MyHotkeyId1
+                'クリップボードをクリア
+                Clipboard.Clear()
+            Case WM_MyHotkeyId2
+                If TSMenuItemSRStart.Enabled Then TSMenuItemSRStart_Click(Me, EventArgs.Empty)
+            Case WM_MyHotkeyId3
+                If TSMenuItemSRStop.Enabled Then TSMenuItemSRStop_Click(Me, EventArgs.Empty)
+            Case WM_MyHotkeyId4
+                '最前面に移動
+                Me.TopMost = True
+                Me.TopMost = False
+                Me.Activate()
+            Case WM_MyHotkeyId5
+                OpenTSMenuItem_Click(Me, EventArgs.Empty)
+            Case WM_MyHotkeyId6
+                '通知領域に格納
+                Me.Hide()
+                OpenTSMenuItem.Enabled = True
+            Case WM_MyHotkeyId7
+                CloseTSMenuItem_Click(Me, EventArgs.Empty)
+        End Select
+    End Sub
 End Class
