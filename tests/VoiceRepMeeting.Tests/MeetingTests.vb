@@ -21,26 +21,23 @@ Public Class MeetingTests
 
     <Fact>
     Public Sub RecognisedTextGoesToTheMeetingAndTheClipboard()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-REC")
-                   Try
-                       PageSends(fmmain, "AddMessageInterTrim", "こんにち")
-                       Assert.True(Pump(Function() fmmain.GcPreTextBox.Text = "こんにち"))
+        Ui.RunMain("CID-REC", Sub(fmmain)
+            PageSends(fmmain, "AddMessageInterTrim", "こんにち")
+            Assert.True(Pump(Function() fmmain.GcPreTextBox.Text = "こんにち"))
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fmmain.GcPreTextBox, {New KeyEventArgs(Keys.F2)})
+            Assert.Equal("", fmmain.GcPreTextBox.Text)
 
-                       PageSends(fmmain, "AddMessage", "こんにちは 皆さん")
-                       Assert.True(Pump(Function() fmmain.TextControl.Text.EndsWith("〇（alice）　こんにちは 皆さん  " & vbLf)))
-                       Assert.Equal("", fmmain.GcPreTextBox.Text)
-                       Assert.Equal("こんにちは 皆さん", Clipboard.GetText())
+            PageSends(fmmain, "AddMessage", "こんにちは 皆さん")
+            Assert.True(Pump(Function() fmmain.TextControl.Text.EndsWith("〇（alice）　こんにちは 皆さん  " & vbLf)))
+            Assert.Equal("", fmmain.GcPreTextBox.Text)
+            Assert.Equal("こんにちは 皆さん", Clipboard.GetText())
 
-                       DirectCast(Field(fmmain, "viewer"), MyClipboardViewer).cpflg = 1
-                       Clipboard.SetText("before")
-                       PageSends(fmmain, "AddMessage", "体験版")
-                       Assert.True(Pump(Function() fmmain.TextControl.Text.EndsWith("〇（alice）　体験版  " & vbLf)))
-                       Assert.Equal("before", Clipboard.GetText())
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+            DirectCast(Field(fmmain, "viewer"), MyClipboardViewer).cpflg = 1
+            Clipboard.SetText("before")
+            PageSends(fmmain, "AddMessage", "体験版")
+            Assert.True(Pump(Function() fmmain.TextControl.Text.EndsWith("〇（alice）　体験版  " & vbLf)))
+            Assert.Equal("before", Clipboard.GetText())
+        End Sub)
     End Sub
 
     <Fact>
@@ -64,31 +61,26 @@ Public Class MeetingTests
 
     <Fact>
     Public Sub MainWindowStartsCollapsedWithItsToolbarControls()
-        Ui.Run(Sub()
-                   Using designed As New FormMain
-                       Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-START")
-                       Try
-                           Dim height As Integer = designed.GcPreTextBox.Height
-                           Assert.False(fmmain.GcPreTextBox.Visible)
-                           Assert.Equal(designed.PanelMain.Height - height, fmmain.PanelMain.Height)
-                           Assert.Equal(designed.Height - height, fmmain.Height)
-                           Assert.Equal(10D, DirectCast(DirectCast(Field(fmmain, "TSNum"), ToolStripControlHost).Control, NumericUpDown).Value)
+        Ui.RunMain("CID-START", Sub(fmmain)
+            Using designed As New FormMain
+                Dim height As Integer = designed.GcPreTextBox.Height
+                Assert.False(fmmain.GcPreTextBox.Visible)
+                Assert.Equal(designed.PanelMain.Height - height, fmmain.PanelMain.Height)
+                Assert.Equal(designed.Height - height, fmmain.Height)
+            End Using
+            Assert.Equal(10D, DirectCast(DirectCast(Field(fmmain, "TSNum"), ToolStripControlHost).Control, NumericUpDown).Value)
 
-                           Dim formlistmember As FormListMember = Field(fmmain, "formlistmember")
-                           fmmain.ctrlChBMember.Checked = True
-                           Assert.True(formlistmember.Visible)
-                           fmmain.ctrlChBMember.Checked = False
-                           Assert.False(formlistmember.Visible)
-                           fmmain.ctrlChBMember.Checked = True
-                           formlistmember.Close()
-                           Assert.False(fmmain.ctrlChBMember.Checked)
-                           Assert.False(formlistmember.Visible)
-                           Assert.False(formlistmember.IsDisposed)
-                       Finally
-                           Ui.CloseMain(fmmain)
-                       End Try
-                   End Using
-               End Sub)
+            Dim formlistmember As FormListMember = Field(fmmain, "formlistmember")
+            fmmain.ctrlChBMember.Checked = True
+            Assert.True(formlistmember.Visible)
+            fmmain.ctrlChBMember.Checked = False
+            Assert.False(formlistmember.Visible)
+            fmmain.ctrlChBMember.Checked = True
+            formlistmember.Close()
+            Assert.False(fmmain.ctrlChBMember.Checked)
+            Assert.False(formlistmember.Visible)
+            Assert.False(formlistmember.IsDisposed)
+        End Sub)
     End Sub
 
 End Class

@@ -20,25 +20,20 @@ Public Class MicTests
 
     <Fact>
     Public Sub RecordingLevelIsRatedByItsBand()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-MIC")
-                   Try
-                       ' An RMS of 500 scores about 73: the fitting band.
-                       fmmain.wave_read(WriteWave(500 * Math.Sqrt(2)))
-                       Assert.Equal("適した音量", fmmain.TSTBPreLebelWord.Text)
-                       Assert.Equal(Color.Green, fmmain.TSTBPreLebelColor.BackColor)
-                       ' An RMS of 20 scores about 35: too quiet.
-                       fmmain.wave_read(WriteWave(20 * Math.Sqrt(2)))
-                       Assert.Equal("小さ過ぎます", fmmain.TSTBPreLebelWord.Text)
-                       Assert.Equal(Color.Blue, fmmain.TSTBPreLebelWord.ForeColor)
-                       ' Silence matches no band: the neutral label.
-                       fmmain.wave_read(WriteWave(0))
-                       Assert.Equal("状態の目安", fmmain.TSTBPreLebelWord.Text)
-                       Assert.Equal(Color.White, fmmain.TSTBPreLebelColor.BackColor)
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+        Ui.RunMain("CID-MIC", Sub(fmmain)
+            ' An RMS of 500 scores about 73: the fitting band.
+            fmmain.wave_read(WriteWave(500 * Math.Sqrt(2)))
+            Assert.Equal("適した音量", fmmain.TSTBPreLebelWord.Text)
+            Assert.Equal(Color.Green, fmmain.TSTBPreLebelColor.BackColor)
+            ' An RMS of 20 scores about 35: too quiet.
+            fmmain.wave_read(WriteWave(20 * Math.Sqrt(2)))
+            Assert.Equal("小さ過ぎます", fmmain.TSTBPreLebelWord.Text)
+            Assert.Equal(Color.Blue, fmmain.TSTBPreLebelWord.ForeColor)
+            ' Silence matches no band: the neutral label.
+            fmmain.wave_read(WriteWave(0))
+            Assert.Equal("状態の目安", fmmain.TSTBPreLebelWord.Text)
+            Assert.Equal(Color.White, fmmain.TSTBPreLebelColor.BackColor)
+        End Sub)
     End Sub
 
 End Class

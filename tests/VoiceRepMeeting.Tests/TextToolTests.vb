@@ -10,39 +10,29 @@ Public Class TextToolTests
 
     <Fact>
     Public Sub EachToolEditsTheMinutes()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-TOOLS")
-                   Try
-                       Using box As New Answerer(DialogResult.No)
-                           Assert.Equal("〇（alice）　こんにちは、今日は。" & vbLf & "〇（bob）　はい。" & vbLf, Apply(fmmain, fmmain.TSBtnKutoten))
-                           Assert.Equal("こんにちは 今日は  " & vbLf & "はい。  " & vbLf, Apply(fmmain, fmmain.TSBtnRemoveName))
-                           Assert.Equal("〇（alice）　こんにちは 今日は  〇（bob）　はい。  ", Apply(fmmain, fmmain.TSBtnRemoveCR))
-                           Assert.Equal("〇（alice）こんにちは今日は" & vbLf & "〇（bob）はい。" & vbLf, Apply(fmmain, fmmain.TSBtnRemoveSpace))
-                           Assert.Equal(Enumerable.Repeat("元に戻しますか？", 4), box.Messages)
-                       End Using
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+        Ui.RunMain("CID-TOOLS", Sub(fmmain)
+            Using box As New Answerer(DialogResult.No)
+                Assert.Equal("〇（alice）　こんにちは、今日は。" & vbLf & "〇（bob）　はい。" & vbLf, Apply(fmmain, fmmain.TSBtnKutoten))
+                Assert.Equal("こんにちは 今日は  " & vbLf & "はい。  " & vbLf, Apply(fmmain, fmmain.TSBtnRemoveName))
+                Assert.Equal("〇（alice）　こんにちは 今日は  〇（bob）　はい。  ", Apply(fmmain, fmmain.TSBtnRemoveCR))
+                Assert.Equal("〇（alice）こんにちは今日は" & vbLf & "〇（bob）はい。" & vbLf, Apply(fmmain, fmmain.TSBtnRemoveSpace))
+                Assert.Equal(Enumerable.Repeat("元に戻しますか？", 4), box.Messages)
+            End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub ToolsRefuseATrialAndAnEmptyTextAndUndoOnYes()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-UNDO")
-                   Try
-                       Using box As New Answerer(DialogResult.Yes)
-                           Assert.Equal(Minutes, Apply(fmmain, fmmain.TSBtnRemoveName))
-                           fmmain.TextControl.Text = ""
-                           fmmain.TSBtnRemoveCR.PerformClick()
-                           fmmain.flogin.trialflg = True
-                           Assert.Equal(Minutes, Apply(fmmain, fmmain.TSBtnKutoten))
-                           Assert.Equal({"元に戻しますか？", "テキストが入力されていません。", "体験版では実行できません。"}, box.Messages)
-                       End Using
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+        Ui.RunMain("CID-UNDO", Sub(fmmain)
+            Using box As New Answerer(DialogResult.Yes)
+                Assert.Equal(Minutes, Apply(fmmain, fmmain.TSBtnRemoveName))
+                fmmain.TextControl.Text = ""
+                fmmain.TSBtnRemoveCR.PerformClick()
+                fmmain.flogin.trialflg = True
+                Assert.Equal(Minutes, Apply(fmmain, fmmain.TSBtnKutoten))
+                Assert.Equal({"元に戻しますか？", "テキストが入力されていません。", "体験版では実行できません。"}, box.Messages)
+            End Using
+        End Sub)
     End Sub
 
 End Class

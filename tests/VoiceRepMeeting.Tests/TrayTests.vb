@@ -9,54 +9,44 @@ Public Class TrayTests
 
     <Fact>
     Public Sub TrayMenuItemsOpenTheirWindows()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-TRAY")
-                   Try
-                       Using box As New Answerer
-                           fmmain.Hide()
-                           fmmain.OpenTSMenuItem.Enabled = True
-                           fmmain.OpenTSMenuItem.PerformClick()
-                           Assert.True(fmmain.Visible)
-                           Assert.False(fmmain.OpenTSMenuItem.Enabled)
+        Ui.RunMain("CID-TRAY", Sub(fmmain)
+            Using box As New Answerer
+                fmmain.Hide()
+                fmmain.OpenTSMenuItem.Enabled = True
+                fmmain.OpenTSMenuItem.PerformClick()
+                Assert.True(fmmain.Visible)
+                Assert.False(fmmain.OpenTSMenuItem.Enabled)
 
-                           fmmain.VersionTSMenuItem.PerformClick()
-                           Assert.Contains("バージョン 1.0.0", box.Messages.Single())
+                fmmain.VersionTSMenuItem.PerformClick()
+                Assert.Contains("バージョン 1.0.0", box.Messages.Single())
 
-                           fmmain.SCutKeyListTStripMenuItem.PerformClick()
-                           fmmain.flogin.trialflg = True
-                           fmmain.SCutKeyListTStripMenuItem.PerformClick()
-                           Dim shortcuts As Form() = Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is FormShortCut OrElse TypeOf f Is FormShortCutTrial).ToArray()
-                           Assert.Equal({GetType(FormShortCut), GetType(FormShortCutTrial)}, shortcuts.Select(Function(f) f.GetType()))
-                           For Each f As Form In shortcuts
-                               f.Dispose()
-                           Next
+                fmmain.SCutKeyListTStripMenuItem.PerformClick()
+                fmmain.flogin.trialflg = True
+                fmmain.SCutKeyListTStripMenuItem.PerformClick()
+                Dim shortcuts As Form() = Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is FormShortCut OrElse TypeOf f Is FormShortCutTrial).ToArray()
+                Assert.Equal({GetType(FormShortCut), GetType(FormShortCutTrial)}, shortcuts.Select(Function(f) f.GetType()))
+                For Each f As Form In shortcuts
+                    f.Dispose()
+                Next
 
-                           fmmain.LicensePutTSMenuItem.PerformClick()
-                           Assert.Same(fmmain.fmlicenseput, box.Forms.Single())
-                       End Using
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+                fmmain.LicensePutTSMenuItem.PerformClick()
+                Assert.Same(fmmain.fmlicenseput, box.Forms.Single())
+            End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HotkeysHideShowAndClearTheClipboard()
-        Ui.Run(Sub()
-                   Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-KEYS")
-                   Try
-                       Hotkey(fmmain, 6)
-                       Assert.False(fmmain.Visible)
-                       Assert.True(fmmain.OpenTSMenuItem.Enabled)
-                       Hotkey(fmmain, 5)
-                       Assert.True(fmmain.Visible)
-                       Clipboard.SetText("result")
-                       Hotkey(fmmain, 1)
-                       Assert.False(Clipboard.ContainsText())
-                   Finally
-                       Ui.CloseMain(fmmain)
-                   End Try
-               End Sub)
+        Ui.RunMain("CID-KEYS", Sub(fmmain)
+            Hotkey(fmmain, 6)
+            Assert.False(fmmain.Visible)
+            Assert.True(fmmain.OpenTSMenuItem.Enabled)
+            Hotkey(fmmain, 5)
+            Assert.True(fmmain.Visible)
+            Clipboard.SetText("result")
+            Hotkey(fmmain, 1)
+            Assert.False(Clipboard.ContainsText())
+        End Sub)
     End Sub
 
 End Class

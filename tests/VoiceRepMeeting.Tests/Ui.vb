@@ -60,11 +60,10 @@ Friend Module Ui
     End Function
 
     ''' <summary>Creates FormMain as BtnLogin_Click does after its licence checks.</summary>
-    Public Function OpenMain(user As String, cid As String, Optional trial As Boolean = False) As FormMain
+    Public Function OpenMain(user As String, cid As String) As FormMain
         Dim login As New FormLogin
         login.TextBUserName.Text = user
         login.TextBCNID.Text = cid
-        login.trialflg = trial
         login.limitdate = Date.Today.AddDays(14)
         Dim fmmain As New FormMain
         fmmain.grname = cid
@@ -78,6 +77,18 @@ Friend Module Ui
         fmmain.OpenTSMenuItem.Enabled = False
         Return fmmain
     End Function
+
+    ''' <summary>Runs the body with one FormMain of user alice, closed afterwards.</summary>
+    Public Sub RunMain(cid As String, body As Action(Of FormMain))
+        Run(Sub()
+                Dim fmmain As FormMain = OpenMain("alice", cid)
+                Try
+                    body(fmmain)
+                Finally
+                    CloseMain(fmmain)
+                End Try
+            End Sub)
+    End Sub
 
     Public Sub CloseMain(fmmain As FormMain)
         fmmain.hubConnection.Stop()
