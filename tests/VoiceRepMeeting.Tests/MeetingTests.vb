@@ -83,4 +83,22 @@ Public Class MeetingTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MainWindowOpensWithAMessageWhenTheHubIsUnreachable()
+        Ui.Run(Sub()
+                   Dim url As String = VoiceRepMeeting.My.Settings.ServerUrl
+                   VoiceRepMeeting.My.Settings("ServerUrl") = "http://localhost:1/"
+                   Try
+                       Using box As New Answerer
+                           Dim fmmain As FormMain = Ui.OpenMain("alice", "CID-DOWN")
+                           Assert.True(fmmain.Visible)
+                           Assert.Equal("正しくネット接続されていない可能性があります。" & vbCrLf & "ネット接続を確認してください。", box.Messages.Single())
+                           Ui.CloseMain(fmmain)
+                       End Using
+                   Finally
+                       VoiceRepMeeting.My.Settings("ServerUrl") = url
+                   End Try
+               End Sub)
+    End Sub
+
 End Class
