@@ -18,7 +18,7 @@ Public Class TrayTests
                 Assert.False(fmmain.OpenTSMenuItem.Enabled)
 
                 fmmain.VersionTSMenuItem.PerformClick()
-                Assert.Contains("バージョン 1.0.0", box.Messages.Single())
+                Assert.Contains("バージョン " & VoiceRepMeeting.My.Application.Info.Version.ToString, box.Messages.Single())
 
                 fmmain.SCutKeyListTStripMenuItem.PerformClick()
                 fmmain.flogin.trialflg = True
