@@ -36,7 +36,6 @@ Public Class FormLogin
     Public LicenseTermTrial As TimeSpan = TimeSpan.FromDays(14)
     Public LicenseTerm As TimeSpan = TimeSpan.FromDays(365)
 
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Integer
     Private Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As Integer, ByVal id As Integer) As Integer
     Private Declare Function VWSoundClose Lib "VWSound.dll" (ByVal handle As IntPtr) As Integer
 
