@@ -628,6 +628,8 @@ Err:
 Err:
     End Sub
     Private Sub FormLogin_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Application.Restart's own Exit closes the forms again: the restart is already under way.
+        If e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
         On Error GoTo Err
 
         ' resta = 1 requests a restart. The confirmation prompt and the remaining cleanup are
