@@ -327,6 +327,9 @@ Partial Public Class FormMain
         'リフレッシュ間隔とメンバー表示
         TSNum = New ToolStripControlHost(New NumericUpDown With {.Minimum = 1, .Value = 10, .Width = 50})
         ToolStripMic.Items.Insert(ToolStripMic.Items.IndexOf(TSLblRefreshTerm) + 1, TSNum)
+        TSNum.AutoSize = False
+        TSNum.Width = 50
+        TSNum.Control.Width = 50
         ctrlChBMember = New CheckBox With {.Text = "メンバー"}
         AddHandler ctrlChBMember.CheckedChanged, AddressOf ctrlChBMember_CheckedChanged
         TSCheckBMember = New ToolStripControlHost(ctrlChBMember) With {.AutoSize = False, .Size = New Size(90, 30)}

@@ -68,7 +68,10 @@ Public Class MeetingTests
                 Assert.Equal(designed.PanelMain.Height - height, fmmain.PanelMain.Height)
                 Assert.Equal(designed.Height - height, fmmain.Height)
             End Using
-            Assert.Equal(10D, DirectCast(DirectCast(Field(fmmain, "TSNum"), ToolStripControlHost).Control, NumericUpDown).Value)
+            Dim tsnum As ToolStripControlHost = Field(fmmain, "TSNum")
+            Assert.Equal(10D, DirectCast(tsnum.Control, NumericUpDown).Value)
+            Assert.InRange(tsnum.Width, 40, 1000)
+            Assert.InRange(tsnum.Control.Width, 40, 1000)
 
             Dim formlistmember As FormListMember = Field(fmmain, "formlistmember")
             fmmain.ctrlChBMember.Checked = True
