@@ -135,9 +135,51 @@ Namespace TXTextControl
         Public Sub ResetContents()
             MyBase.Clear()
             ClearUndo()
+            undoTexts.Clear()
+            redoTexts.Clear()
+        End Sub
+
+        ' Mono's RichTextBox undo loses text put in through SelectedText, so Undo and Redo work from
+        ' this history of the document's earlier and later texts, one entry a change.
+        Private ReadOnly undoTexts As New Stack(Of String)
+        Private ReadOnly redoTexts As New Stack(Of String)
+        Private lastText As String = ""
+        Private restoring As Boolean
+
+        Public Shadows ReadOnly Property CanUndo As Boolean
+            Get
+                Return undoTexts.Count > 0
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property CanRedo As Boolean
+            Get
+                Return redoTexts.Count > 0
+            End Get
+        End Property
+
+        Public Shadows Sub Undo()
+            If CanUndo Then Restore(undoTexts, redoTexts)
+        End Sub
+
+        Public Shadows Sub Redo()
+            If CanRedo Then Restore(redoTexts, undoTexts)
+        End Sub
+
+        ' Puts back the newest text of one history and keeps the current text in the other.
+        Private Sub Restore(source As Stack(Of String), keep As Stack(Of String))
+            keep.Push(lastText)
+            restoring = True
+            Text = source.Pop()
+            restoring = False
         End Sub
 
         Protected Overrides Sub OnTextChanged(e As EventArgs)
+            If Not restoring AndAlso Text <> lastText Then
+                undoTexts.Push(lastText)
+                redoTexts.Clear()
+            End If
+            lastText = Text
             MyBase.OnTextChanged(e)
             RaiseEvent Changed(Me, e)
         End Sub

@@ -28,6 +28,19 @@ Public Class EditorTests
             fmmain.TSMenuItemAllSelect.PerformClick()
             fmmain.TSMenuItemCopy.PerformClick()
             Assert.Equal(" defbc", Clipboard.GetText())
+
+            fmmain.TextControl.Text = ""
+            fmmain.TextControl.Selection.Text = "one" & vbLf
+            fmmain.TextControl.Selection.Text = "two" & vbLf
+            fmmain.TSMenuItemUndo.PerformClick()
+            Assert.Equal("one" & vbLf, fmmain.TextControl.Text)
+            fmmain.TSMenuItemRedo.PerformClick()
+            Assert.Equal("one" & vbLf & "two" & vbLf, fmmain.TextControl.Text)
+            fmmain.TextControl.Select(0, 3)
+            fmmain.TSMenuItemPaste.PerformClick()
+            Assert.Equal(" defbc" & vbLf & "two" & vbLf, fmmain.TextControl.Text)
+            fmmain.TSMenuItemUndo.PerformClick()
+            Assert.Equal("one" & vbLf & "two" & vbLf, fmmain.TextControl.Text)
         End Sub)
     End Sub
 
@@ -60,6 +73,7 @@ Public Class EditorTests
                 fmmain.TSMenuItemNew.PerformClick()
                 Assert.Equal("新しいファイルを作成します。入力されたテキストはクリアされます。" & vbCrLf & "実行してもよろしいですか？", box.Messages.Last())
                 Assert.Equal("", fmmain.TextControl.Text)
+                Assert.False(fmmain.CanUndo)
                 Assert.Contains("[無題]", fmmain.Text)
 
                 fmmain.flogin.trialflg = True
