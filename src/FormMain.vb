@@ -325,7 +325,7 @@ Partial Public Class FormMain
         Me.Height -= ggcpretextheight
 
         'リフレッシュ間隔とメンバー表示
-        TSNum = New ToolStripControlHost(New NumericUpDown With {.Minimum = 1, .Value = 10, .Width = 50})
+        TSNum = New ToolStripControlHost(New NumericUpDown With {.Minimum = 1, .Value = 10})
         ToolStripMic.Items.Insert(ToolStripMic.Items.IndexOf(TSLblRefreshTerm) + 1, TSNum)
         TSNum.AutoSize = False
         TSNum.Width = 50
