@@ -47,7 +47,7 @@ Public Class FormLogin
         ' Lets FormClosing skip its confirmation prompt while Windows is ending the session.
         If (m.Msg = WM_QUERYENDSESSION) Then
             'ＰＣシャットダウン
-            fmmain.myHub.Invoke("Leave", fmmain.grname)
+            If fmmain IsNot Nothing Then fmmain.myHub.Invoke("Leave", fmmain.grname)
             systemShutdown = True
         End If
         MyBase.WndProc(m)

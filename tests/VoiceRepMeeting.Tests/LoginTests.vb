@@ -25,6 +25,17 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub WindowsShutdownWithOnlyTheLoginWindowIsLetThrough()
+        Ui.Run(Sub()
+                   Using login As New FormLogin
+                       Dim m As Message = Message.Create(login.Handle, &H11, IntPtr.Zero, IntPtr.Zero)
+                       GetType(FormLogin).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(login, {m})
+                       Assert.True(login.systemShutdown)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LicenceKeyFormRefusesWrongKeys()
         Ui.Run(Sub()
                    Using login As New FormLogin, fmlicenseput As New FormLicensePut, box As New Answerer
