@@ -159,7 +159,7 @@ Err:
 
             End Try
         End If
-        If System.IO.File.Exists(fmmain.errlog) Then
+        If fmmain IsNot Nothing AndAlso System.IO.File.Exists(fmmain.errlog) Then
             Try
                 File.Delete(fmmain.errlog)
             Catch ex As Exception
@@ -167,7 +167,7 @@ Err:
             End Try
         End If
 
-        fmmain.NotifyIcon1.Visible = False
+        If fmmain IsNot Nothing Then fmmain.NotifyIcon1.Visible = False
 
         Try
             fmmain.myHub.Invoke("Leave", fmmain.grname)
