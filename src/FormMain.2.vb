@@ -292,6 +292,20 @@ Partial Public Class FormMain
             hubConnectionS.Start().Wait()
 
         Catch ex As Exception
+            Timer1.Stop()
+            formchromemsgp.Close()
+            Cursor.Current = Cursors.Default
+            PanelMain.Height -= ggcpretextheight
+            Me.Height -= ggcpretextheight
+            GcPreTextBox.Visible = False
+            TSBtnSRStart.Enabled = True
+            TSBtnSRStop.Enabled = False
+            TSBtnReset.Enabled = False
+            TSMenuItemSRStart.Enabled = True
+            TSMenuItemSRStop.Enabled = False
+            TSLblRefreshTerm.Enabled = True
+            TSNum.Enabled = True
+            UnregisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1)
             MsgBox("正しくネット接続されていない可能性があります。" & vbCrLf & _
                            "ネット接続を確認してください。", 0 + 262144 + 65536, msgtitle)
             Exit Sub
