@@ -217,6 +217,8 @@ Err:
         If TextBUserName.Text <> "" And TextBCNID.Text <> "" Then
             flgfirst = True
             Me.Hide()
+        Else
+            WindowState = FormWindowState.Normal
         End If
 
         LblCopyPaste.Visible = False

@@ -553,8 +553,8 @@ Partial Public Class FormMain
         Wait(1000)
         If Not p1.HasExited Then
             p1.Kill()
-            p1.Dispose()
         End If
+        p1.Dispose()
         Exit Sub
 L0:
 

@@ -590,7 +590,7 @@ err:
         gdirty = False
         Exit Sub
 err:
-
+        MsgBox("ファイルを開けませんでした。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
     End Sub
 
     Private Sub filesave()
