@@ -40,7 +40,7 @@ Partial Public Class FormMain
         On Error GoTo err1
 
         If Me.TextControl.Text = "" Then
-            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
             Exit Sub
         End If
         ' The whole document goes to the clipboard as the only undo snapshot for this command.
@@ -61,7 +61,7 @@ Partial Public Class FormMain
             ' Matches come from the trimmed text, but each one is located again in the control by
             ' its text. The search starts where the previous label was deleted, so positions never
             ' need to line up with the trimmed copy.
-            rf = Me.TextControl.Find(mstr, rf, CType(16, FindOptions))
+            rf = Me.TextControl.Find(mstr, rf, FindOptions.NoMessageBox)
             Me.TextControl.Selection.Text = ""
 
             m = m.NextMatch()
@@ -70,7 +70,7 @@ Partial Public Class FormMain
         ' TopMost keeps the form above other windows while the undo prompt is shown. It is cleared
         ' again straight after.
         Me.TopMost = True
-        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
         Me.TopMost = False
         If rf = vbYes Then
             Me.TextControl.Focus()
@@ -111,7 +111,7 @@ err1:
         On Error GoTo err1
 
         If Me.TextControl.Text = "" Then
-            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
             Exit Sub
         End If
 
@@ -134,7 +134,7 @@ err1:
         Me.TextControl.Text = String.Join(vbLf, lines)
 
         Me.TopMost = True
-        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
         Me.TopMost = False
         If rf = vbYes Then
             Me.TextControl.Focus()
@@ -231,7 +231,7 @@ err1:
         On Error GoTo err1
 
         If Me.TextControl.Text = "" Then
-            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
             Exit Sub
         End If
 
@@ -253,7 +253,7 @@ err1:
         rf = 0
         Where = vbLf
         Do While rf <> -1
-            rf = Me.TextControl.Find(Where, rf, CType(16, FindOptions))
+            rf = Me.TextControl.Find(Where, rf, FindOptions.NoMessageBox)
             Me.TextControl.Selection.Text = ""
 
         Loop
@@ -261,7 +261,7 @@ err1:
         rf = 0
         Where = vbCr
         Do While rf <> -1
-            rf = Me.TextControl.Find(Where, rf, CType(16, FindOptions))
+            rf = Me.TextControl.Find(Where, rf, FindOptions.NoMessageBox)
             Me.TextControl.Selection.Text = ""
 
         Loop
@@ -269,13 +269,13 @@ err1:
         rf = 0
         Where = vbCrLf
         Do While rf <> -1
-            rf = Me.TextControl.Find(Where, rf, CType(16, FindOptions))
+            rf = Me.TextControl.Find(Where, rf, FindOptions.NoMessageBox)
             Me.TextControl.Selection.Text = ""
 
         Loop
 
         Me.TopMost = True
-        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
         Me.TopMost = False
         If rf = vbYes Then
             Me.TextControl.Focus()
@@ -309,7 +309,7 @@ err1:
         End If
 
         If Me.TextControl.Text = "" Then
-            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            MsgBox("テキストが入力されていません。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
             Exit Sub
         End If
 
@@ -333,7 +333,7 @@ err1:
         rf = 0
 
         Me.TopMost = True
-        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        rf = MsgBox("元に戻しますか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
         Me.TopMost = False
         If rf = vbYes Then
             Me.TextControl.Focus()
@@ -525,7 +525,7 @@ err:
 
         cstr_ = Me.TextControl.Text
 
-        ans = MsgBox("新しいファイルを作成します。入力されたテキストはクリアされます。" & Chr(13) & Chr(10) & "実行してもよろしいですか？", vbYesNo + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        ans = MsgBox("新しいファイルを作成します。入力されたテキストはクリアされます。" & vbCrLf & "実行してもよろしいですか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
 
 
         If ans = vbYes Then
@@ -590,7 +590,7 @@ err:
         gdirty = False
         Exit Sub
 err:
-        MsgBox("ファイルを開けませんでした。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+        MsgBox("ファイルを開けませんでした。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
     End Sub
 
     Private Sub filesave()
@@ -883,7 +883,7 @@ err1:
             wave_read(recfile)
             reccnt = 0
 
-            MsgBox("10秒間の入力音声を録音しました。", vbOKOnly + vbMsgBoxSetForeground + &H40000, "Voice Rep Meeting")
+            MsgBox("10秒間の入力音声を録音しました。", vbOKOnly + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
 
             TSBtnSoundRec.Enabled = True
             TSBtnSoundRecStop.Enabled = False

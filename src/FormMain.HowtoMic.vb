@@ -10,14 +10,14 @@ Partial Public Class FormMain
         ' no network.
         On Error GoTo ErrorHandler
         If Not System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable Then
-            MsgBox("ネットワークに接続されていません。", CType(&H40000, MsgBoxStyle) Or MsgBoxStyle.MsgBoxSetForeground, "Voice Rep Meeting")
+            MsgBox("ネットワークに接続されていません。", MB_TOPMOST Or MsgBoxStyle.MsgBoxSetForeground, "Voice Rep Meeting")
             Exit Sub
         End If
         Process.Start("https://help.example/VoiceRepMeeting/HowTo.html")
         ' Stops a successful open from falling into the handler.
         Exit Sub
 ErrorHandler:
-        MsgBox("ネットが接続されていません", CType(&H40000, MsgBoxStyle) Or MsgBoxStyle.MsgBoxSetForeground, "Voice Rep Meeting")
+        MsgBox("ネットが接続されていません", MB_TOPMOST Or MsgBoxStyle.MsgBoxSetForeground, "Voice Rep Meeting")
     End Sub
 
 End Class

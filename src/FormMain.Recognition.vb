@@ -121,7 +121,7 @@ Partial Public Class FormMain
 
         If waveInGetNumDevs() <= 0 Then
             '利用できるマイクがない場合
-            Dim response As MsgBoxResult = MsgBox("録音デバイスがすべて無効になっています。", 0 + 262144 + 65536, msgtitle)
+            Dim response As MsgBoxResult = MsgBox("録音デバイスがすべて無効になっています。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
             If response = vbOK Then
 
                 'コントロールパネルの録音デバイスを表示
@@ -136,7 +136,7 @@ Partial Public Class FormMain
 
         'ネット接続確認
         If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable = False Then
-            MsgBox("ネットワークに接続されていません。" & vbCrLf & "音声入力を実行するには、ネット接続が必要です。", 0 + 262144 + 65536, msgtitle)
+            MsgBox("ネットワークに接続されていません。" & vbCrLf & "音声入力を実行するには、ネット接続が必要です。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
             Exit Sub
         End If
 
@@ -149,7 +149,7 @@ Partial Public Class FormMain
 
             If kakunin = 0 Then
                 Dim response As MsgBoxResult = MsgBox("既にChromeが起動しています。" & vbCrLf & _
-                                                      "全てのChromeを強制的に閉じてもよろしいですか？", 4 + 262144 + 65536, msgtitle)
+                                                      "全てのChromeを強制的に閉じてもよろしいですか？", vbYesNo + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
                 If response = vbYes Then
                     kakunin = 1
                 Else
@@ -307,7 +307,7 @@ Partial Public Class FormMain
             TSNum.Enabled = True
             UnregisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1)
             MsgBox("正しくネット接続されていない可能性があります。" & vbCrLf & _
-                           "ネット接続を確認してください。", 0 + 262144 + 65536, msgtitle)
+                           "ネット接続を確認してください。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
             Exit Sub
         End Try
 
@@ -355,7 +355,7 @@ Partial Public Class FormMain
             formchromemsgp.Close()
             MsgBox("ご利用のChromeのバージョンとchromedriverに不整合があります。" & vbCrLf & _
                     "更新が必要です。" & vbCrLf & _
-                    "更新プログラムを起動します。", 65536 + 262144, msgtitle)
+                    "更新プログラムを起動します。", vbMsgBoxSetForeground + MB_TOPMOST, msgtitle)
             Dim pcds2() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName("chromedriver")
             For Each p As System.Diagnostics.Process In pcds2
 
@@ -461,7 +461,7 @@ Partial Public Class FormMain
         If hubConnection.State = Microsoft.AspNet.SignalR.Client.ConnectionState.Disconnected Then
             Try
 
-                MsgBox("コネクションを再接続するために、本ソフトを再起動します。", 0 + 262144 + 65536, msgtitle)
+                MsgBox("コネクションを再接続するために、本ソフトを再起動します。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
                 StartFunc2()
 
 
@@ -490,7 +490,7 @@ Partial Public Class FormMain
 
             If brestartsh = True Then
                 Try
-                    MsgBox("コネクションを再接続するために、本ソフトを再起動します。", 0 + 262144 + 65536, msgtitle)
+                    MsgBox("コネクションを再接続するために、本ソフトを再起動します。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
                     StartFunc2()
                 Catch ex As Exception
                     StartFunc3()
@@ -509,7 +509,7 @@ Partial Public Class FormMain
                     myHub.Invoke("ReUserSet", New Object() {uname, grname})
 
                 Catch ex As Exception
-                    MsgBox("コネクションを再接続するために、本ソフトを再起動します。", 0 + 262144 + 65536, msgtitle)
+                    MsgBox("コネクションを再接続するために、本ソフトを再起動します。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
                     StartFunc2()
                 End Try
             End If
@@ -519,7 +519,7 @@ Partial Public Class FormMain
             Try
                 myHub.Invoke("AllUsersName", New Object() {grname})
             Catch ex As Exception
-                MsgBox("コネクションを再接続するために、本ソフトを再起動します。", 0 + 262144 + 65536, msgtitle)
+                MsgBox("コネクションを再接続するために、本ソフトを再起動します。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
                 StartFunc2()
             End Try
 

@@ -371,7 +371,7 @@ Partial Public Class FormMain
             myHub.Invoke("AllUsersName", New Object() {grname})
         Catch ex As Exception
             MsgBox("正しくネット接続されていない可能性があります。" & vbCrLf &
-                   "ネット接続を確認してください。", 0 + 262144 + 65536, msgtitle)
+                   "ネット接続を確認してください。", vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
         End Try
     End Sub
 
@@ -532,7 +532,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub VersionTSMenuItem_Click(sender As Object, e As EventArgs) Handles VersionTSMenuItem.Click
-        MsgBox(msgtitle & vbCrLf & "バージョン " & My.Application.Info.Version.ToString, 0 + 262144 + 65536, msgtitle)
+        MsgBox(msgtitle & vbCrLf & "バージョン " & My.Application.Info.Version.ToString, vbOKOnly + MB_TOPMOST + vbMsgBoxSetForeground, msgtitle)
     End Sub
 
     Private Sub LicensePutTSMenuItem_Click(sender As Object, e As EventArgs) Handles LicensePutTSMenuItem.Click
