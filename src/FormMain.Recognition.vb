@@ -190,7 +190,7 @@ Partial Public Class FormMain
         Cursor.Current = Cursors.WaitCursor
 
         'Escキーを登録する
-        Dim carmoretu As Integer = RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1, 0, VK_ESC)
+        RegisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1, MyHotkeyModifier1, MyHotkeyVirtualKey1)
 
         If srn = 0 Then
             'プレテキストのクリア
@@ -767,7 +767,7 @@ L0:
         TSLabelRTime.Text = "00:00:00"
 
         'Escキーを解除する
-        Dim carmoretu As Integer = UnregisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1)
+        UnregisterHotKey(Me.Handle.ToInt32, WM_MyHotkeyId1)
 
         Exit Sub
 L0:

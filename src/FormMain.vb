@@ -224,10 +224,6 @@ Partial Public Class FormMain
     ''' </summary>
     Private Const msgtitle As String = "Voice Rep Meeting"
     ''' <summary>
-    ''' Virtual key of Escape, registered as hotkey 1 while recognition runs.
-    ''' </summary>
-    Private Const VK_ESC As Integer = &H1B
-    ''' <summary>
     ''' Second 16-character page key, made by GeneratePassword2 and passed to the page as ip.
     ''' </summary>
     Private wivpp As String
