@@ -705,20 +705,13 @@ Err:
         regkey.Close()
 
         ' ホットキーの設定を解除します。
-        Dim res1 As Integer
-        Dim res2 As Integer
-        Dim res3 As Integer
-        Dim res4 As Integer
-        Dim res5 As Integer
-        Dim res6 As Integer
-        Dim res7 As Integer
-        res1 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId1)
-        res2 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId2)
-        res3 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId3)
-        res4 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId4)
-        res5 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId5)
-        res6 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId6)
-        res7 = UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId7)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId1)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId2)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId3)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId4)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId5)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId6)
+        UnregisterHotKey(Me.Handle.ToInt32(), fmmain.WM_MyHotkeyId7)
 
         '音声を開放する
         If fmmain.hwnwav <> Nothing Then

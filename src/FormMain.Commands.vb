@@ -161,10 +161,8 @@ err1:
 
 
         If (tsR.TotalSeconds >= 0) Then
-            Dim y As String
             ' TimeSpan custom formats need the colons escaped.
-            y = tsR.ToString("hh\:mm\:ss")
-            TSLabelRTime.Text = y
+            TSLabelRTime.Text = tsR.ToString("hh\:mm\:ss")
         Else
             ' The label is no longer updated once the remaining time goes negative. Recognition is
             ' stopped, timeflg is set and a 2-second balloon tells the user to restart.
@@ -518,12 +516,9 @@ err:
 
     Private Sub filennew()
 
-        Dim cstr_ As String
         Dim ans As Integer
 
         On Error GoTo err
-
-        cstr_ = Me.TextControl.Text
 
         ans = MsgBox("新しいファイルを作成します。入力されたテキストはクリアされます。" & vbCrLf & "実行してもよろしいですか？", vbYesNo + vbMsgBoxSetForeground + MB_TOPMOST, "Voice Rep Meeting")
 
@@ -767,8 +762,6 @@ err:
     End Sub
 
     Private Sub TextControl_Changed(sender As Object, e As EventArgs) Handles TextControl.Changed
-        Dim cstr_ As String
-
         On Error GoTo err
         EnableToolbarButtons()
 
@@ -779,8 +772,7 @@ err:
             Me.TSMenuItemAllSelect.Enabled = True
         End If
 
-        cstr_ = Me.TextControl.Text
-        If cstr_.Length = 0 Then
+        If Me.TextControl.Text.Length = 0 Then
             Exit Sub
         End If
 
@@ -933,15 +925,10 @@ err1:
 
         fs = New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
 
-        Dim flen As Integer = fs.Length
-
-        Dim arr(flen - 1) As Byte
         ' num is the offset into each destination buffer, not a file position. The stream advances
         ' with every Read, so the header fields must be read in exactly this file order.
         Dim num As Integer = 0
         Dim readBytes As Integer = 0
-
-        Dim l As Integer = flen
 
 
         'ヘッダ呼びこみ
@@ -992,7 +979,6 @@ err1:
         ' sample count. For example, 320000 bytes gives 160000 samples.
         Chunksize = CInt(Chunksize / 2)
         Dim ArrData(Chunksize) As Double
-        Dim ArrData2(Chunksize) As Double
 
         Dim Byte2(1) As Byte
 
@@ -1004,8 +990,6 @@ err1:
             ' which matches the little-endian WAV layout on x86 and x64.
             ArrData(i) = BitConverter.ToInt16(Byte2, 0)
             wavSumm = wavSumm + (ArrData(i) * ArrData(i))
-
-            ArrData2(i) = 0
 
         Next
 

@@ -332,7 +332,7 @@ Partial Public Class FormMain
 
             'ウィンドウの位置と大きさ
             Dim windowpos As String = "--window-position=0,-2000"
-            Dim windowsize As String = "--window-size=" & CStr(1015) & ",800"
+            Dim windowsize As String = "--window-size=1015,800"
 
             'ChromeOptionsオブジェクトの作成
             Dim options = New OpenQA.Selenium.Chrome.ChromeOptions
